@@ -139,10 +139,10 @@ Partial Public Class AddinModule
                     End If
 
                 Finally
-                    If iActInsp IsNot Nothing Then
+                    If iActInsp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(iActInsp) Then
                         System.Runtime.InteropServices.Marshal.ReleaseComObject(iActInsp)
                     End If
-                    If _mailmessage IsNot Nothing Then
+                    If _mailmessage IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(_mailmessage) Then
                         System.Runtime.InteropServices.Marshal.ReleaseComObject(_mailmessage)
                     End If
                     e.Cancel = True
@@ -249,10 +249,10 @@ Partial Public Class AddinModule
             End If
 
         Finally
-            If iActInsp IsNot Nothing Then
+            If iActInsp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(iActInsp) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(iActInsp)
             End If
-            If _mailmessage IsNot Nothing Then
+            If _mailmessage IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(_mailmessage) Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(_mailmessage)
             End If
         End Try

@@ -34,7 +34,7 @@ Public Class HttpWorker
     End Sub
 
 
-    Public Function ZalbefenHttpLicense(UrlWert As String) As String
+    Public Function BscHttpLicense(UrlWert As String) As String
 
         Try
 

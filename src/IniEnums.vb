@@ -51,8 +51,8 @@ Public Class IniEnums
     End Enum
 
     ''' <summary>
-    ''' The explicit numbers, not the member order, define each result code; Ok is 0 and every other
-    ''' code is negative, so do not renumber them.
+    ''' The explicit numbers, not the member order, define each result code; the successes Ok and
+    ''' ProduktRegistrationErfolgreich are 0 and every other code is negative, so do not renumber them.
     ''' </summary>
     Public Enum eAktivierungsResponse
         Ok = 0
@@ -66,6 +66,7 @@ Public Class IniEnums
         AccountEMailSendenFehlgeschlagen = -121
         ProduktRegistrationFehlgeschlagen = -130
         ProduktRegistrationSchonErfolgt = -131
+        ProduktRegistrationErfolgreich = 0
 
     End Enum
 

@@ -29,6 +29,7 @@ Public Class LIzenzenEintragen
         ' The account file is read once here, and every activation attempt in this dialog uses
         ' these values.
         IniAcc = New IniLicAcc(Safesender.GlobalDefs.LizenzdateiAccount, GlobalDefs.AppPathLog)
+        IniSettings = New IniSettings(AppIniSettings, GlobalDefs.AppPathLog)
     End Sub
     Private Sub LIzenzenEintragen_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
@@ -63,7 +64,7 @@ Public Class LIzenzenEintragen
     ''' </summary>
     Private Sub btSpeichern_Click(sender As Object, e As EventArgs) Handles btSpeichern.Click
         Dim Antwort As String = String.Empty
-        Dim Response As Enums.eAktivierungsResponse
+        Dim Response As IniEnums.eAktivierungsResponse
         Try
             Dim myHTTP As HttpUebertragung
             '' Produkt aktivieren
@@ -82,21 +83,21 @@ Public Class LIzenzenEintragen
                         ' The reply must be a member name or numeric value of
                         ' eAktivierungsResponse. Anything else becomes AktivierungFehlgeschlagen,
                         ' which no Case handles, so only the message box appears.
-                        Response = [Enum].Parse(GetType(Enums.eAktivierungsResponse), Antwort)
+                        Response = [Enum].Parse(GetType(IniEnums.eAktivierungsResponse), Antwort)
                     Catch ex As Exception
-                        Response = Enums.eAktivierungsResponse.AktivierungFehlgeschlagen
+                        Response = IniEnums.eAktivierungsResponse.AktivierungFehlgeschlagen
                         MsgBox("Falsche Antwort vom Lizenzierungsserver", MsgBoxStyle.MsgBoxHelp, "Falsche Antwort")
                     End Try
                     '' Antwort auswerten
                     Select Case Response
-                        Case Enums.eAktivierungsResponse.ProduktRegistrationSchonErfolgt
+                        Case IniEnums.eAktivierungsResponse.ProduktRegistrationSchonErfolgt
                             log.Logschreiben("Lizenz " & MaskedTextBox1.Text & " wurde bereits aktiviert. Bitte prüfen")
                             MsgBox("Diese Lizenz wurde bereits aktiviert", MsgBoxStyle.Information, "Lizenz bereits im Einsatz!")
                             Me.Close()
-                        Case Enums.eAktivierungsResponse.ProduktRegistrationFehlgeschlagen
+                        Case IniEnums.eAktivierungsResponse.ProduktRegistrationFehlgeschlagen
                             MsgBox("Produktaktivierung fehlgeschlagen. Bitte in einigen Minuten erneut probieren", MsgBoxStyle.Information, "Produktaktivierung fehlgeschlagen")
                             Me.Close()
-                        Case Enums.eAktivierungsResponse.ProduktRegistrationErfolgreich
+                        Case IniEnums.eAktivierungsResponse.ProduktRegistrationErfolgreich
                             log.Logschreiben("Lizenz erfolgreich aktiviert: " & MaskedTextBox1.Text)
                             MsgBox("Lizenz erfolgreich aktiviert", MsgBoxStyle.Information, "Produktaktivierung erfolgreich")
                             Me.IniSettings.LastLicenseControl = DateAdd(DateInterval.Day, -1, Date.Now())

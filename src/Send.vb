@@ -192,9 +192,9 @@ Public Class Send
         Dim Mailversand As Sender
 
         If rbSicherSenden.Checked Then
-            Mailversand = New Sender(txtSchluessel.Text, MailId, AppPathLog, Sender.SendMode.Complete, _Empfaengeradresse, _SenderAdresse, _Betreff)
+            Mailversand = New Sender(txtSchluessel.Text, MailId, AppPathLog, Safesender.Sender.SendMode.Complete, _Empfaengeradresse, _SenderAdresse, _Betreff)
         Else
-            Mailversand = New Sender(txtSchluessel.Text, MailId, AppPathLog, Sender.SendMode.OnlyAttachments, _Empfaengeradresse, _SenderAdresse, _Betreff)
+            Mailversand = New Sender(txtSchluessel.Text, MailId, AppPathLog, Safesender.Sender.SendMode.OnlyAttachments, _Empfaengeradresse, _SenderAdresse, _Betreff)
         End If
 
         Mailversand.ProduktLizenziert = DemoVersion

@@ -59,9 +59,9 @@ Namespace My.Resources
         '''<summary>
         '''  Sucht eine lokalisierte Ressource vom Typ System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property bsc_logo() As System.Drawing.Bitmap
+        Friend ReadOnly Property zalbefen_logo() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("bsc_logo", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("zalbefen_logo", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property

@@ -1,0 +1,106 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports Microsoft.Office.Interop.Outlook
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared set-up: a fresh SafeSender folder, the add-in started by the host example, the licence
+''' server stand-in, and the answering of modal dialogs.
+''' </summary>
+Public Module Umgebung
+
+    Public Const Adresse As String = "ich@example.org"
+
+    ''' <summary>Empties the SafeSender and Outlook stand-in folders, as on a new machine.</summary>
+    Public Sub Zuruecksetzen()
+        For Each Ordner In {Safesender.GlobalDefs.AppPathRoot, Host.Datenordner, Path.GetDirectoryName(Safesender.GlobalDefs.LizenzdateiAccount)}
+            If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
+        Next
+        Safesender.GlobalDefs._mailmessage = Nothing
+        Safesender.GlobalDefs._Running = False
+    End Sub
+
+    ''' <summary>Starts the add-in as the host example does and opens its compose window.</summary>
+    Public Function Starten() As Verfassen
+        Dim App As New _Application(Host.Datenordner, Adresse)
+        Dim Fenster As New Verfassen(Host.AddinStarten(GetType(Safesender.AddinModule).Assembly.Location, App), App)
+        Fenster.Show()
+        Return Fenster
+    End Function
+
+    Public Function Knopf(Fenster As Form, Text As String) As Button
+        Return Alle(Of Button)(Fenster).First(Function(b) b.Text = Text)
+    End Function
+
+    Public Function Alle(Of T As Control)(Wurzel As Control) As List(Of T)
+        Dim Liste As New List(Of T)
+        For Each c As Control In Wurzel.Controls
+            If TypeOf c Is T Then Liste.Add(CType(c, T))
+            Liste.AddRange(Alle(Of T)(c))
+        Next
+        Return Liste
+    End Function
+
+    ''' <summary>The mails in the stand-in's Outbox or Inbox folder (one folder each).</summary>
+    Public Function Mails(Name As String) As String()
+        Dim Ordner As String = Path.Combine(Host.Datenordner, Name)
+        If Not Directory.Exists(Ordner) Then Return {}
+        Return Directory.GetDirectories(Ordner).OrderBy(Function(d) d).ToArray
+    End Function
+
+    Public Function FreierPort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim Port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return Port
+    End Function
+
+End Module
+
+''' <summary>
+''' Answers the modal dialogs that open while it lives: message boxes are closed with the button
+''' given (default the first) and their texts kept; other forms are handed to the actions, in order.
+''' </summary>
+Public Class Dialoge
+    Implements IDisposable
+
+    Public ReadOnly Meldungen As New List(Of String)
+    Public ReadOnly Formulare As New List(Of Form)
+    Private ReadOnly Handlungen As Queue(Of Action(Of Form))
+    Private ReadOnly Erledigt As New HashSet(Of Form)
+    Private ReadOnly WithEvents Uhr As New Timer With {.Interval = 100}
+    Public Antwort As String
+
+    Public Sub New(ParamArray Handlungen() As Action(Of Form))
+        Me.Handlungen = New Queue(Of Action(Of Form))(Handlungen)
+        Uhr.Start()
+    End Sub
+
+    Private Sub Uhr_Tick(sender As Object, e As EventArgs) Handles Uhr.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Modal OrElse Not f.Visible OrElse Erledigt.Contains(f) Then Continue For
+            Erledigt.Add(f)
+            If f.GetType.Name = "MessageBoxForm" Then
+                Meldungen.Add(f.Text & ": " & MeldungsText(f))
+                Dim Knoepfe = Umgebung.Alle(Of Button)(f)
+                Dim k As Button = If(Antwort Is Nothing, Knoepfe.First, Knoepfe.First(Function(b) b.Text.Replace("&", "") = Antwort))
+                k.PerformClick()
+            Else
+                Formulare.Add(f)
+                If Handlungen.Count > 0 Then Handlungen.Dequeue()(f) Else f.Close()
+            End If
+        Next
+    End Sub
+
+    Private Shared Function MeldungsText(f As Form) As String
+        Dim Feld = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(Feld Is Nothing, "", CStr(Feld.GetValue(f)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Uhr.Stop()
+        Uhr.Dispose()
+    End Sub
+End Class
