@@ -12,13 +12,33 @@ Public Module Umgebung
 
     Public Const Adresse As String = "ich@example.org"
 
-    ''' <summary>Empties the SafeSender and Outlook stand-in folders, as on a new machine.</summary>
+    ''' <summary>File into which the stand-in xdg-open on PATH writes each address it is given.</summary>
+    Public ReadOnly BrowserProtokoll As String = BrowserEinrichten()
+
+    Private Function BrowserEinrichten() As String
+        Dim Ordner As String = Path.Combine(Path.GetTempPath, "xdg-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Ordner)
+        Dim Skript As String = Path.Combine(Ordner, "xdg-open")
+        File.WriteAllText(Skript, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & Path.Combine(Ordner, "adressen.txt") & """" & vbLf)
+        Process.Start("chmod", "+x " & Skript).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Ordner & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Return Path.Combine(Ordner, "adressen.txt")
+    End Function
+
+    ''' <summary>The addresses opened in the browser so far.</summary>
+    Public Function BrowserAdressen() As String()
+        Return If(File.Exists(BrowserProtokoll), File.ReadAllLines(BrowserProtokoll), {})
+    End Function
+
+    ''' <summary>Empties the SafeSender and Outlook stand-in folders, as on a new machine, and lets
+    ''' GlobalDefs create the SafeSender folders again.</summary>
     Public Sub Zuruecksetzen()
         For Each Ordner In {Safesender.GlobalDefs.AppPathRoot, Host.Datenordner, Path.GetDirectoryName(Safesender.GlobalDefs.LizenzdateiAccount)}
             If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
         Next
         Safesender.GlobalDefs._mailmessage = Nothing
         Safesender.GlobalDefs._Running = False
+        Safesender.GlobalDefs.Einstellungen()
     End Sub
 
     ''' <summary>Starts the add-in as the host example does and opens its compose window.</summary>
@@ -60,6 +80,51 @@ Public Module Umgebung
 End Module
 
 ''' <summary>
+''' The licence server stand-in (stubs/LicService) on a free port, with Settings.ini pointing the
+''' add-in at it; Text() holds what it printed.
+''' </summary>
+Public Class LizenzServer
+    Implements IDisposable
+
+    Private ReadOnly Ausgabe As New List(Of String)
+    Private ReadOnly Prozess As Process
+
+    Public Sub New()
+        Dim Port As Integer = Umgebung.FreierPort
+        Dim Start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LicService.exe") & """ " & Port) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        Prozess = Process.Start(Start)
+        AddHandler Prozess.OutputDataReceived, Sub(s, e)
+                                                    SyncLock Ausgabe
+                                                        If e.Data IsNot Nothing Then Ausgabe.Add(e.Data)
+                                                    End SyncLock
+                                                End Sub
+        Prozess.BeginOutputReadLine()
+        Warten(Function() Text() <> "")
+        Dim Ini As New Safesender.IniSettings(Safesender.GlobalDefs.AppIniSettings, Safesender.GlobalDefs.AppPathLog)
+        Ini.LicenseServer = "127.0.0.1:" & Port
+    End Sub
+
+    ''' <summary>Everything printed so far, one line each.</summary>
+    Public Function Text() As String
+        SyncLock Ausgabe
+            Return String.Join(vbLf, Ausgabe)
+        End SyncLock
+    End Function
+
+    Public Shared Sub Warten(Bedingung As Func(Of Boolean))
+        Dim Ende As Date = Date.Now.AddSeconds(20)
+        While Not Bedingung() AndAlso Date.Now < Ende
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Prozess.HasExited Then Prozess.Kill()
+    End Sub
+End Class
+
+''' <summary>
 ''' Answers the modal dialogs that open while it lives: message boxes are closed with the button
 ''' given (default the first) and their texts kept; other forms are handed to the actions, in order.
 ''' </summary>
@@ -70,7 +135,7 @@ Public Class Dialoge
     Public ReadOnly Formulare As New List(Of Form)
     Private ReadOnly Handlungen As Queue(Of Action(Of Form))
     Private ReadOnly Erledigt As New HashSet(Of Form)
-    Private ReadOnly WithEvents Uhr As New Timer With {.Interval = 100}
+    Private WithEvents Uhr As New Timer With {.Interval = 100}
     Public Antwort As String
 
     Public Sub New(ParamArray Handlungen() As Action(Of Form))
