@@ -61,8 +61,11 @@ Public Class Aktivierung
             Case IniEnums.eAktivierungsResponse.AktivierungFehlgeschlagen
                 Meldung(Antwort, "Die Aktivierung ist fehlgeschlagen. Bitte in einigen Minuten erneut probieren.")
 
+            Case -5 To -2
+                Meldung(Antwort, "Der Lizenzserver ist nicht erreichbar (" & Antwort & ")." & vbNewLine & "Internetverbindung vorhanden?")
+
             Case Else
-                Meldung(Antwort, "Aktivierung nicht möglich. Antwort des Lizenzservers: " & Antwort & vbNewLine & "Internetverbindung vorhanden?")
+                Meldung(Antwort, "Aktivierung nicht möglich. Antwort des Lizenzservers: " & Antwort)
 
         End Select
 

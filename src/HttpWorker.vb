@@ -69,7 +69,9 @@ Public Class HttpWorker
 
             ' On failure the method returns "-5", "-4", "-3" or "-2" instead, on the same string
             ' channel as a decrypted reply.
-            Return tools.tool.DeCrypt(_StreamReader.ReadToEnd())
+            Dim Antwort As String = _StreamReader.ReadToEnd()
+            _Response.Close()
+            Return tools.tool.DeCrypt(Antwort)
 
 
         Catch ex As WebException

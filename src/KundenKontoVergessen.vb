@@ -51,8 +51,10 @@ Public Class KundenKontoVergessen
             HinweisSetzen("Zu dieser E-Mail-Adresse wurde kein Kundenkonto gefunden. Bitte Eingabe prüfen!", True)
         ElseIf Code = IniEnums.eAktivierungsResponse.AccountEMailSendenFehlgeschlagen Then
             HinweisSetzen("Die E-Mail mit den Kontodaten konnte nicht gesendet werden. Bitte später erneut probieren.", True)
+        ElseIf Code >= -5 And Code <= -2 Then
+            HinweisSetzen("Der Lizenzserver ist nicht erreichbar (" & Code & "). Internetverbindung vorhanden?", True)
         ElseIf Code < 0 Then
-            HinweisSetzen("Der Lizenzserver ist nicht erreichbar oder hat die Anfrage abgelehnt (" & Code & "). Internetverbindung vorhanden?", True)
+            HinweisSetzen("Der Lizenzserver hat die Anfrage abgelehnt (" & Code & ").", True)
         Else
             HinweisSetzen("Unerwartete Antwort vom Lizenzserver: " & Antwort, True)
         End If

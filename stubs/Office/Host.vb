@@ -68,8 +68,8 @@ Public Class Verfassen
         Me.App = App
         Text = "Neue E-Mail - " & Modul.AddinName
         Width = 560
-        Height = 520
-        Dim Fluss As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
+        Height = 600
+        Dim Fluss As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .AutoScroll = True}
         Dim Leiste As New FlowLayoutPanel With {.AutoSize = True}
         For Each Knopf As ADXRibbonButton In Host.Komponenten(Of ADXRibbonButton)(Modul)
             Dim b As New Button With {.Text = Knopf.Caption, .AutoSize = True}
