@@ -49,11 +49,11 @@ Module GlobalDefs
     Public LizenzdateiAccountAlt As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "ZalbefenLicense\license.lic")
 
     ''' <summary>
-    ''' Windows paths are case-insensitive, so this resolves to the same folder as AppPathRoot even
-    ''' though "Safesender" and "SafeSender" differ in case.
+    ''' The licence files lie in the same folder as AppPathRoot, spelt alike so that this holds where
+    ''' paths are case-sensitive too.
     ''' </summary>
-    Public LizenzdateiAccount As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Safesender\license.lic")
-    Public LizenzdateiAktivierung As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Safesender\UserLic.Lic")
+    Public LizenzdateiAccount As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SafeSender\license.lic")
+    Public LizenzdateiAktivierung As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SafeSender\UserLic.Lic")
 
     ''' <summary>
     ''' A failed launch is swallowed without a log entry; the same holds for the other website

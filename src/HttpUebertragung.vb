@@ -33,7 +33,7 @@ Public Class HttpUebertragung
         End If
 
 
-        If Not IniProxy.ProxyAktiviert Then
+        If Not IniProxy.ProxyAktiviert OrElse Not (IniProxy.ProxyDefault OrElse IniProxy.ProxyIndividuell) Then
             httpworker = New HttpWorker(LogPfad, UrlBasis, False, False, "", 0, "", "")
         Else
             If IniProxy.ProxyDefault Then

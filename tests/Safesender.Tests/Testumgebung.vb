@@ -30,10 +30,20 @@ Public Module Umgebung
         Return If(File.Exists(BrowserProtokoll), File.ReadAllLines(BrowserProtokoll), {})
     End Function
 
+    ''' <summary>Mono 6.8 hands a URL to xdg-open only if its first try, which looks the URL up as a
+    ''' program on PATH, succeeds (w32process-unix.c keeps the failed result); so the stand-in's folder
+    ''' gets a program at that path which writes the URL to the same log.</summary>
+    Public Sub BrowserAdresseErwarten(Url As String)
+        Dim Programm As String = Path.GetDirectoryName(BrowserProtokoll) & "/" & Url
+        Directory.CreateDirectory(Path.GetDirectoryName(Programm))
+        File.WriteAllText(Programm, "#!/bin/sh" & vbLf & "echo """ & Url & """ >> """ & BrowserProtokoll & """" & vbLf)
+        Process.Start("chmod", "+x """ & Programm & """").WaitForExit()
+    End Sub
+
     ''' <summary>Empties the SafeSender and Outlook stand-in folders, as on a new machine, and lets
     ''' GlobalDefs create the SafeSender folders again.</summary>
     Public Sub Zuruecksetzen()
-        For Each Ordner In {Safesender.GlobalDefs.AppPathRoot, Host.Datenordner, Path.GetDirectoryName(Safesender.GlobalDefs.LizenzdateiAccount)}
+        For Each Ordner In {Safesender.GlobalDefs.AppPathRoot, Host.Datenordner}
             If Directory.Exists(Ordner) Then Directory.Delete(Ordner, True)
         Next
         Safesender.GlobalDefs._mailmessage = Nothing
@@ -48,6 +58,24 @@ Public Module Umgebung
         Fenster.Show()
         Return Fenster
     End Function
+
+    ''' <summary>Body and attachment names of the mail that MailSchreiben writes.</summary>
+    Public Const Mailtext As String = "Grüße aus Köln: Maße für Öl und Äpfel, schöne Tage"
+    Public ReadOnly Anhaenge As String() = {"Preisliste.txt", "Vertrag.csv"}
+
+    ''' <summary>Writes a mail into the compose window: one recipient, subject "Angebot", Mailtext and
+    ''' the two attachments, new files in a temp folder.</summary>
+    Public Sub MailSchreiben(Fenster As Verfassen, Optional An As String = "bob@example.org")
+        Fenster.txtAn.Text = An
+        Fenster.txtBetreff.Text = "Angebot"
+        Fenster.txtText.Text = Mailtext
+        Dim Ordner As String = Path.Combine(Path.GetTempPath, "anhang-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Ordner)
+        For Each Name In Anhaenge
+            File.WriteAllText(Path.Combine(Ordner, Name), "Inhalt von " & Name)
+            Fenster.lstAnhaenge.Items.Add(Path.Combine(Ordner, Name))
+        Next
+    End Sub
 
     Public Function Knopf(Fenster As Form, Text As String) As Button
         Return Alle(Of Button)(Fenster).First(Function(b) b.Text = Text)
