@@ -77,7 +77,6 @@ Partial Public Class AddinModule
             Dim AbfrageSichersendenForm As New AbfrageSichersenden(AppIniSettings, ImageListeIcon, AppPathLog)
             AbfrageSichersendenForm.ShowDialog()
             If AbfrageSichersendenForm.SicherSendengewuenscht = True Then
-                _Running = True
                 _mailmessage = Nothing
                 Dim iActInsp As Outlook._Inspector = OutlookApp.ActiveInspector
                 Try
@@ -124,6 +123,7 @@ Partial Public Class AddinModule
                             ' Sichere Mail funktioniert auch mit POP3
                         End If
 
+                        _Running = True
                         Dim strBetreff As String = _mailmessage.Subject
                         Dim SendForm As New Send(ImageListeIcon, GetMailaddressFromOutlookMailItem, GetSenderMailadresse(), strBetreff)
                         Dim monitor As Rectangle = System.Windows.Forms.Screen.GetBounds(SendForm)

@@ -67,8 +67,8 @@ Public Class KernTests
         File.WriteAllText(UsrDatei, tools.tool.Crypt("[Lizenz]" & vbCrLf & "Username" & vbCrLf))
         Assert.Equal("", New IniLicAcc(AccDatei, GlobalDefs.AppPathLog).KontoName)
         Assert.Equal("", New IniLicUsr(UsrDatei, GlobalDefs.AppPathLog).Username)
-        Assert.Contains("Fehler AccLic LicStreamAuslesen bei Zeile: KontoName", LogText())
-        Assert.Contains("Fehler UsrLic LicStreamAuslesen bei Zeile: Username", LogText())
+        Assert.Contains("Fehler AccLic LicStreamAuslesen bei Zeile: KontoName", Umgebung.LogText())
+        Assert.Contains("Fehler UsrLic LicStreamAuslesen bei Zeile: Username", Umgebung.LogText())
     End Sub
 
     <Fact>
@@ -200,7 +200,7 @@ Public Class KernTests
     Public Sub Job16_ManifestNichtErreichbar_FalseUndLog()
         Dim Url As String = "http://127.0.0.1:" & Umgebung.FreierPort & "/Safesender.xml"
         Assert.False(New UpdateManager(New Version(1, 5, 0, 0), Url).UpdateExists)
-        Assert.Contains("Updateprüfung nicht möglich: " & Url, LogText())
+        Assert.Contains("Updateprüfung nicht möglich: " & Url, Umgebung.LogText())
     End Sub
 
     ' ---- job 18: licence-server client ----
@@ -241,7 +241,7 @@ Public Class KernTests
     Public Sub Job18_KeinServer_Minus5UndLog()
         ServerEintragen("127.0.0.1:" & Umgebung.FreierPort)
         Assert.Equal(-5, New HttpUebertragung(GlobalDefs.AppPathLog, "KONTO1", "pw").SmsAccountKontoStand())
-        Assert.Contains("Fehler -5", LogText())
+        Assert.Contains("Fehler -5", Umgebung.LogText())
     End Sub
 
     <Fact>
@@ -264,10 +264,6 @@ Public Class KernTests
     Private Shared Sub ServerEintragen(HostUndPort As String)
         Dim Ini As New IniSettings(GlobalDefs.AppIniSettings, GlobalDefs.AppPathLog) With {.LicenseServer = HostUndPort}
     End Sub
-
-    Private Shared Function LogText() As String
-        Return String.Join(vbLf, Directory.GetFiles(GlobalDefs.AppPathLog).Select(Function(d) File.ReadAllText(d)))
-    End Function
 
     ''' <summary>An HttpListener on a free port that answers every request with the bytes the
     ''' function gives for its raw request target (404 for Nothing) and keeps the targets; as a proxy

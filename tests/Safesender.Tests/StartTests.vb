@@ -1,6 +1,6 @@
 Imports Safesender
 
-''' <summary>Jobs 1, 2, 3 and 17: the start, "sicher senden", the send interception and help, each
+''' <summary>Jobs 1 and 2: the start and "sicher senden", each
 ''' run from the host example.</summary>
 Public Class StartTests
 
@@ -15,7 +15,7 @@ Public Class StartTests
             For Each Ordner In {"Config", "Data", "Log", "Temp", "Template"}
                 Assert.True(Directory.Exists(GlobalDefs.AppPathRoot & Ordner), Ordner)
             Next
-            Dim Log As String = File.ReadAllText(Directory.GetFiles(GlobalDefs.AppPathLog).Single)
+            Dim Log As String = Umgebung.LogText()
             Assert.Contains("Installationsverzeichnis", Log)
             Assert.Contains("Updateprüfung nicht möglich", Log)
             For Each Beschriftung In {"sicher senden", "Einstellungen", "SMS-senden", "Hilfe"}

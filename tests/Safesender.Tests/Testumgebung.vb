@@ -12,15 +12,13 @@ Public Module Umgebung
 
     Public Const Adresse As String = "ich@example.org"
 
-    ''' <summary>File into which the stand-in xdg-open on PATH writes each address it is given.</summary>
+    ''' <summary>File into which the browser stand-ins write each address they are given.</summary>
     Public ReadOnly BrowserProtokoll As String = BrowserEinrichten()
 
+    ''' <summary>A folder put first on PATH for the browser stand-ins.</summary>
     Private Function BrowserEinrichten() As String
-        Dim Ordner As String = Path.Combine(Path.GetTempPath, "xdg-" & Guid.NewGuid.ToString("N"))
+        Dim Ordner As String = Path.Combine(Path.GetTempPath, "browser-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Ordner)
-        Dim Skript As String = Path.Combine(Ordner, "xdg-open")
-        File.WriteAllText(Skript, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & Path.Combine(Ordner, "adressen.txt") & """" & vbLf)
-        Process.Start("chmod", "+x " & Skript).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", Ordner & ":" & Environment.GetEnvironmentVariable("PATH"))
         Return Path.Combine(Ordner, "adressen.txt")
     End Function
@@ -30,15 +28,20 @@ Public Module Umgebung
         Return If(File.Exists(BrowserProtokoll), File.ReadAllLines(BrowserProtokoll), {})
     End Function
 
-    ''' <summary>Mono 6.8 hands a URL to xdg-open only if its first try, which looks the URL up as a
-    ''' program on PATH, succeeds (w32process-unix.c keeps the failed result); so the stand-in's folder
-    ''' gets a program at that path which writes the URL to the same log.</summary>
+    ''' <summary>Mono 6.8 opens a URL only if its first try, which looks the URL up as a program on
+    ''' PATH, succeeds (it does not go on to xdg-open); so the PATH folder gets a program at that path
+    ''' which writes the URL to the log. Another address finds no program and is not logged.</summary>
     Public Sub BrowserAdresseErwarten(Url As String)
         Dim Programm As String = Path.GetDirectoryName(BrowserProtokoll) & "/" & Url
         Directory.CreateDirectory(Path.GetDirectoryName(Programm))
         File.WriteAllText(Programm, "#!/bin/sh" & vbLf & "echo """ & Url & """ >> """ & BrowserProtokoll & """" & vbLf)
         Process.Start("chmod", "+x """ & Programm & """").WaitForExit()
     End Sub
+
+    ''' <summary>Everything the add-in logged so far.</summary>
+    Public Function LogText() As String
+        Return String.Join(vbLf, Directory.GetFiles(Safesender.GlobalDefs.AppPathLog).Select(Function(d) File.ReadAllText(d)))
+    End Function
 
     ''' <summary>Empties the SafeSender and Outlook stand-in folders, as on a new machine, and lets
     ''' GlobalDefs create the SafeSender folders again.</summary>
