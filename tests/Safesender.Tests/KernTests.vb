@@ -170,8 +170,10 @@ Public Class KernTests
     ' ---- job 16: update check ----
 
     <Fact>
-    Public Sub Job16_NeuereVersion_WirdGefundenUndGeladen()
-        Dim Inhalt As Byte() = Encoding.ASCII.GetBytes("MZ-installer-" & Guid.NewGuid.ToString)
+    Public Sub Job16_NeuereVersion_WirdGefundenGeladenUndGestartet()
+        ' The "installer" is a script that leaves a mark, so that its start can be seen.
+        Dim Marke As String = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N"))
+        Dim Inhalt As Byte() = Encoding.ASCII.GetBytes("#!/bin/sh" & vbLf & "touch " & Marke & vbLf)
         Dim Name As String = "Setup-" & Guid.NewGuid.ToString("N") & ".exe"
         Using Server As New Webserver(Function(Anfrage) If(Anfrage.EndsWith(Name), Inhalt, Nothing))
             Server.Manifest("1.6.0.0", "http://127.0.0.1:" & Server.Port & "/dl/" & Name)
@@ -182,6 +184,9 @@ Public Class KernTests
             Try
                 Assert.Equal(Name, Path.GetFileName(Datei))
                 Assert.Equal(Inhalt, File.ReadAllBytes(Datei))
+                Process.Start("chmod", "+x " & Datei).WaitForExit()
+                Manager.InstallUpdateAndClose(Datei, True, UpdateManager.InstallMode.Normal)
+                Assert.True(File.Exists(Marke))
             Finally
                 File.Delete(Datei)
             End Try
