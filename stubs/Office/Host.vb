@@ -21,19 +21,15 @@ Public Module Host
             Console.Error.WriteLine("Aufruf: Office.exe <Pfad zu Safesender.dll> [eigene Mailadresse]")
             Environment.Exit(2)
         End If
-        Dim App As New _Application(Datenordner, If(args.Length > 1, args(1), "ich@example.org"))
-        Application.Run(New Verfassen(AddinStarten(args(0), App), App))
+        ' As the add-in loader of Office, the add-in runs in an AppDomain of its own whose base is the
+        ' add-in's folder: its assemblies are found there, and it has no entry assembly.
+        Dim Domaene As AppDomain = AppDomain.CreateDomain("SafeSender", Nothing,
+            New AppDomainSetup With {.ApplicationBase = IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(0)))})
+        CType(Domaene.CreateInstanceAndUnwrap(GetType(Starter).Assembly.FullName, GetType(Starter).FullName), Starter).Starten(args)
     End Sub
 
     ''' <summary>Creates the add-in as Office does and raises its start events.</summary>
     Public Function AddinStarten(DllPfad As String, App As _Application) As ADXAddinModule
-        ' As the add-in loader of Office, assemblies are resolved from the add-in's own folder.
-        Dim Ordner As String = IO.Path.GetDirectoryName(IO.Path.GetFullPath(DllPfad))
-        AddHandler AppDomain.CurrentDomain.AssemblyResolve,
-            Function(s, e)
-                Dim Datei As String = IO.Path.Combine(Ordner, New AssemblyName(e.Name).Name & ".dll")
-                Return If(IO.File.Exists(Datei), Assembly.LoadFrom(Datei), Nothing)
-            End Function
         Dim Typ As Type = Array.Find(Assembly.LoadFrom(IO.Path.GetFullPath(DllPfad)).GetExportedTypes,
             Function(t) t.GetCustomAttributes(GetType(ProgIdAttribute), False).Cast(Of ProgIdAttribute).Any(Function(p) p.Value = "SafeSender.AddinModule"))
         Dim Modul As ADXAddinModule = CType(Activator.CreateInstance(Typ), ADXAddinModule)
@@ -50,6 +46,16 @@ Public Module Host
     End Function
 
 End Module
+
+''' <summary>Starts Outlook with the add-in inside the add-in's AppDomain.</summary>
+Public Class Starter
+    Inherits MarshalByRefObject
+
+    Public Sub Starten(args() As String)
+        Dim App As New _Application(Host.Datenordner, If(args.Length > 1, args(1), "ich@example.org"))
+        Application.Run(New Verfassen(Host.AddinStarten(args(0), App), App))
+    End Sub
+End Class
 
 ''' <summary>The compose window: one mail, a button per ribbon button, and a plain "Senden".</summary>
 Public Class Verfassen
