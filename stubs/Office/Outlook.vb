@@ -39,14 +39,13 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Public ReadOnly Property Session As [NameSpace]
         Public Property ActiveInspector As _Inspector
-        Public Property Beendet As Boolean
 
         Public Function CreateItem(ItemType As OlItemType) As Object
             Return New MailItem(Me)
         End Function
 
         Public Sub Quit()
-            Beendet = True
+            System.Windows.Forms.Application.Exit()
         End Sub
     End Class
 
@@ -179,7 +178,6 @@ Namespace Microsoft.Office.Interop.Outlook
         End Sub
     End Class
 
-    ''' <summary>Indexed from 1, as in Outlook.</summary>
     Public Class Attachments
         Inherits List(Of Attachment)
 
@@ -188,12 +186,6 @@ Namespace Microsoft.Office.Interop.Outlook
             MyBase.Add(Anhang)
             Return Anhang
         End Function
-
-        Default Public Overloads ReadOnly Property Item(Index As Integer) As Attachment
-            Get
-                Return MyBase.Item(Index - 1)
-            End Get
-        End Property
     End Class
 
     Public Class _MailItem
@@ -212,7 +204,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Property HTMLBody As String
         Public Property SendUsingAccount As Account
         Public Property SenderEmailAddress As String
-        Public Property Sent As Boolean
 
         Public ReadOnly Property Session As [NameSpace]
             Get
@@ -263,7 +254,6 @@ Namespace Microsoft.Office.Interop.Outlook
         ''' <summary>Writes the mail into the Outbox folder.</summary>
         Public Sub Send()
             Ablegen(IO.Path.Combine(App.Datenordner, "Outbox"))
-            Sent = True
         End Sub
 
         ''' <summary>Writes the mail into the given folder (the inbox).</summary>
@@ -285,7 +275,7 @@ Namespace Microsoft.Office.Interop.Outlook
             Text.AppendLine("Anhänge: " & String.Join("; ", Attachments.ConvertAll(Function(a) a.FileName)))
             Text.AppendLine()
             Text.AppendLine(If(String.IsNullOrEmpty(HTMLBody), Body, HTMLBody))
-            IO.File.WriteAllText(IO.Path.Combine(Ziel, "Mail.txt"), Text.ToString, Encoding.UTF8)
+            IO.File.WriteAllText(IO.Path.Combine(Ziel, "Mail.txt"), Text.ToString)
             For Each Anhang As Attachment In Attachments
                 Anhang.SaveAsFile(IO.Path.Combine(Ziel, Anhang.FileName))
             Next
