@@ -10,16 +10,12 @@ Public Class Aktivierung
 
     Public b As Boolean = False
 
-    Private ImageListe As ImageList
-
     Public Sub New(ImageList As ImageList, KontoName As String, Passwort As String)
 
         Lizenztool.InitializeDLL("LICENSE_KEY_PLACEHOLDER")
         log.LogPfadFestlegen(AppPathLog)
 
-        ' Es gibt kein Formular; die Bildliste wird nur aufbewahrt.
-        ImageListe = ImageList
-
+        ' Es gibt kein Formular, die Bildliste wird nicht gebraucht.
         b = Aktivieren(KontoName, Passwort)
 
     End Sub

@@ -3,7 +3,6 @@
 ''' </summary>
 Public Class BuildBodies
 
-    Private _Betreff As String
     Private _Empfaenger As String
     Private _Schluessel As String
     Private _Datum As Date
@@ -11,7 +10,6 @@ Public Class BuildBodies
     ''' <param name="Datum">Zeitpunkt als Text (DateTime.Now.ToString); ist er nicht lesbar, gilt
     ''' die aktuelle Zeit.</param>
     Sub New(Betreff As String, Empfaenger As String, Schluessel As String, Datum As String)
-        _Betreff = Betreff
         _Empfaenger = Empfaenger
         _Schluessel = Schluessel
         If Not Date.TryParse(Datum, _Datum) Then _Datum = Date.Now
