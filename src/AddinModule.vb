@@ -26,7 +26,7 @@ Partial Public Class AddinModule
             If System.IO.File.Exists(AppCodebase) Then SafesenderVersion = Version.Parse(FileVersionInfo.GetVersionInfo(AppCodebase).ProductVersion)
 
 
-            Dim updateMgr As New ZalbefenAutoUpdater.ZalbefenAutoUpdate.UpdateManager(SafesenderVersion, "http://updates.example/Safesender/1.5/Safesender.xml")
+            Dim updateMgr As New ZalbefenAutoUpdater.ZalbefenAutoUpdate.UpdateManager(SafesenderVersion, "https://updates.example/Safesender/1.5/Safesender.xml")
             If updateMgr.UpdateExists Then
                 If MsgBox("Neue Version für SafeSender vorhanden." _
                           & vbCrLf & "Bitte Installation durchführen. Dauer ca. 1-2 Minuten.", MsgBoxStyle.YesNo, "Neue Version Safesender " & updateMgr.UpdateVersion.ToString) = MsgBoxResult.Yes Then
@@ -76,12 +76,13 @@ Partial Public Class AddinModule
 
             Dim AbfrageSichersendenForm As New AbfrageSichersenden(AppIniSettings, ImageListeIcon, AppPathLog)
             AbfrageSichersendenForm.ShowDialog()
+            AbfrageSichersendenForm.Dispose()
             If AbfrageSichersendenForm.SicherSendengewuenscht = True Then
                 _mailmessage = Nothing
-                Dim iActInsp As Outlook._Inspector = OutlookApp.ActiveInspector
                 Try
-                    If TypeOf (iActInsp.CurrentItem) Is Outlook._MailItem Then
-                        _mailmessage = TryCast(iActInsp.CurrentItem, Outlook._MailItem)
+                    ' Das gesendete Element, nicht das des aktiven Inspectors (bei Antworten im Lesebereich gibt es keinen).
+                    If TypeOf (e.Item) Is Outlook._MailItem Then
+                        _mailmessage = TryCast(e.Item, Outlook._MailItem)
                         Dim objRecpt As Outlook.Recipient
                         For Each objRecpt In _mailmessage.Recipients
                             If Not objRecpt.Resolved Then
@@ -139,12 +140,7 @@ Partial Public Class AddinModule
                     End If
 
                 Finally
-                    If iActInsp IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(iActInsp) Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(iActInsp)
-                    End If
-                    If _mailmessage IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(_mailmessage) Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(_mailmessage)
-                    End If
+                    ' Das Element des Ereignisses gibt Add-in Express selbst frei; der Send-Dialog verwendet es weiter.
                     e.Cancel = True
                 End Try
             End If
@@ -313,6 +309,7 @@ Partial Public Class AddinModule
             .Top = ((monitor.Height - .Height) / 2)
             .FormBorderStyle = FormBorderStyle.Fixed3D
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub

@@ -403,7 +403,7 @@ Partial Public Class Einstellungen
 
     Private Sub btUpdatepruefen_Click(sender As Object, e As EventArgs) Handles btUpdatepruefen.Click
         Dim codeBase As String =
-    New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase).AbsolutePath
+    New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase).LocalPath
         Dim assemblyVersion As Version = Version.Parse("1.0.0.0")
         If (System.IO.File.Exists(codeBase)) Then
             assemblyVersion = Version.Parse(
@@ -412,7 +412,7 @@ Partial Public Class Einstellungen
         End If
 
         Dim UpdateMan As New ZalbefenAutoUpdater.ZalbefenAutoUpdate.UpdateManager(assemblyVersion,
-        "http://updates.vendor.example/Safesender/1.5/Safesender.xml")
+        "https://updates.vendor.example/Safesender/1.5/Safesender.xml")
 
         If UpdateMan.UpdateExists = True Then
             log.Logschreiben("Neues Update online verfügbar. Starte Download")

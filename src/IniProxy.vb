@@ -75,12 +75,20 @@ Public Class IniProxy
             GetSetString(Safesender.IniEnums.eGetSetMode.SetMode, Safesender.IniEnums.eProxyHeader.Proxy, Safesender.IniEnums.eProxyKey.ProxyUser, value)
         End Set
     End Property
+    ''' <summary>
+    ''' Stored through tools.tool.Crypt; an entry written in plain text before is read as it stands.
+    ''' </summary>
     Public Property ProxyPasswort() As String
         Get
-            Return GetSetString(Safesender.IniEnums.eGetSetMode.GetMode, Safesender.IniEnums.eProxyHeader.Proxy, Safesender.IniEnums.eProxyKey.ProxyPasswort)
+            Dim Wert As String = GetSetString(Safesender.IniEnums.eGetSetMode.GetMode, Safesender.IniEnums.eProxyHeader.Proxy, Safesender.IniEnums.eProxyKey.ProxyPasswort)
+            Try
+                Return tools.tool.DeCrypt(Wert)
+            Catch ex As Exception
+                Return Wert
+            End Try
         End Get
         Set(ByVal value As String)
-            GetSetString(Safesender.IniEnums.eGetSetMode.SetMode, Safesender.IniEnums.eProxyHeader.Proxy, Safesender.IniEnums.eProxyKey.ProxyPasswort, value)
+            GetSetString(Safesender.IniEnums.eGetSetMode.SetMode, Safesender.IniEnums.eProxyHeader.Proxy, Safesender.IniEnums.eProxyKey.ProxyPasswort, tools.tool.Crypt(value))
         End Set
     End Property
 #End Region

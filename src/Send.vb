@@ -383,6 +383,7 @@ Public Class Send
             .Top = (r.Height - .Height) / 2 ' ...für die zu berücksichtigende Boundary ist ja egal, worauf das Rectangle zurückgeht ...
             .FormBorderStyle = FormBorderStyle.Fixed3D
             .ShowDialog()
+            .Dispose()
 
         End With
 

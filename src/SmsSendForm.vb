@@ -56,9 +56,8 @@ Public Class SmsSendForm
             Exit Sub
         End If
 
-        ' The form closes at a balance of 1 or less, so a balance of exactly one message also ends
-        ' the dialog before anything can be typed.
-        If KontostandPruefen() <= 1 Then
+        ' The form closes when no message can be paid for; a balance of one still allows one SMS.
+        If KontostandPruefen() < 1 Then
             Close()
             Exit Sub
         End If

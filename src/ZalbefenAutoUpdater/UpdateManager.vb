@@ -7,7 +7,7 @@ Namespace Global.ZalbefenAutoUpdater.ZalbefenAutoUpdate
     ''' <summary>
     ''' Prüft an Hand eines Manifests, ob eine neuere Version vorliegt, lädt das Installationsprogramm
     ''' herunter und startet es. Das Manifest ist ein kleines XML:
-    ''' &lt;Update&gt;&lt;Version&gt;1.6.0.0&lt;/Version&gt;&lt;Url&gt;http://.../Setup.exe&lt;/Url&gt;&lt;/Update&gt;
+    ''' &lt;Update&gt;&lt;Version&gt;1.6.0.0&lt;/Version&gt;&lt;Url&gt;https://.../Setup.exe&lt;/Url&gt;&lt;/Update&gt;
     ''' </summary>
     Public Class UpdateManager
 
@@ -32,7 +32,8 @@ Namespace Global.ZalbefenAutoUpdater.ZalbefenAutoUpdate
 
         ''' <summary>
         ''' Liest das Manifest; True, wenn seine Version neuer ist als die installierte. Ist das
-        ''' Manifest nicht erreichbar oder nicht lesbar, wird das protokolliert und es gibt False.
+        ''' Manifest nicht erreichbar oder nicht lesbar, oder nennt ein über https gelesenes Manifest ein
+        ''' Installationsprogramm ohne https, wird das protokolliert und es gibt False.
         ''' </summary>
         Public ReadOnly Property UpdateExists As Boolean
             Get
@@ -43,6 +44,9 @@ Namespace Global.ZalbefenAutoUpdater.ZalbefenAutoUpdate
                     End Using
                     UpdateVersion = Version.Parse(Manifest.Element("Version").Value.Trim)
                     _DownloadUrl = Manifest.Element("Url").Value.Trim
+                    If New Uri(_ManifestUrl).Scheme = Uri.UriSchemeHttps AndAlso New Uri(_DownloadUrl).Scheme <> Uri.UriSchemeHttps Then
+                        Throw New WebException("Installationsprogramm nicht über https: " & _DownloadUrl)
+                    End If
                     Return UpdateVersion > _InstallierteVersion
                 Catch ex As Exception
                     tools.log.Logschreiben("Updateprüfung nicht möglich: " & _ManifestUrl & " " & ex.Message)

@@ -1,3 +1,5 @@
+Imports AddinExpress.MSO
+Imports Microsoft.Office.Interop.Outlook
 Imports Safesender
 
 ''' <summary>Jobs 3 and 17: the question on "Senden" (AbfrageSichersenden) and the help page, each run
@@ -92,6 +94,32 @@ Public Class AbfrageTests
             Assert.Equal(2, d.Formulare.Count)
             Assert.Empty(Umgebung.Mails("Outbox"))
             Application.OpenForms.OfType(Of Send).Single.Dispose()
+        End Using
+    End Sub
+
+    ''' <summary>The checks and the Send dialog take the mail being sent, also when no inspector is open
+    ''' (an inline reply in the reading pane) or another mail is.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Senden_Ja_NimmtDieGesendeteMail(AndereMailOffen As Boolean)
+        Using Fenster = Umgebung.Starten(), d As New Dialoge(Antworten(True, False))
+            Dim App = AddinModule.CurrentInstance.OutlookApp
+            If AndereMailOffen Then
+                Umgebung.MailSchreiben(Fenster, "a@example.org; b@example.org")
+                Fenster.Mail()
+            Else
+                App.ActiveInspector = Nothing
+            End If
+            Dim Antwort = CType(App.CreateItem(OlItemType.olMailItem), MailItem)
+            Antwort.To = "bob@example.org"
+            Dim e As New ADXOlItemSendEventArgs(Antwort)
+            Host.Komponenten(Of ADXOutlookAppEvents)(AddinModule.CurrentInstance).Single.RaiseItemSend(e)
+            Assert.True(e.Cancel)
+            Application.OpenForms.OfType(Of Send).Single.btSenden.PerformClick()
+            Assert.StartsWith("Demo-Lizenz abgelaufen.:", d.Meldungen.Single)
+            Dim Mail As String = File.ReadAllText(Path.Combine(Umgebung.Mails("Outbox").Single, "Mail.txt"))
+            Assert.Contains("An: bob@example.org", Mail)
         End Using
     End Sub
 

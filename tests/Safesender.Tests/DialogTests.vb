@@ -140,6 +140,7 @@ Public Class DialogTests
         Assert.Equal({"0", "0", "Demo-Version", "Kundenkonto eintragen", "False"}, Lizenz)
         Assert.Equal(New Object() {True, True, False, "proxy.example", 3128D, "anna", "geheim", True}, Wieder)
         Assert.Contains("ProxyServer=proxy.example", File.ReadAllText(GlobalDefs.AppHttpProxyDatei))
+        Assert.DoesNotContain("geheim", File.ReadAllText(GlobalDefs.AppHttpProxyDatei))
         Assert.True(New IniSettings(GlobalDefs.AppIniSettings, GlobalDefs.AppPathLog).AskSaveSend)
     End Sub
 
@@ -170,7 +171,7 @@ Public Class DialogTests
                                                       e.btUpdatepruefen.PerformClick()
                                                   End Sub)
         Assert.Equal("Updateprüfung: keine neuere Version vorhanden", d.Meldungen.Single)
-        Assert.Contains("Updateprüfung nicht möglich: http://updates.vendor.example/Safesender/1.5/Safesender.xml", Umgebung.LogText())
+        Assert.Contains("Updateprüfung nicht möglich: https://updates.vendor.example/Safesender/1.5/Safesender.xml", Umgebung.LogText())
     End Sub
 #End Region
 
