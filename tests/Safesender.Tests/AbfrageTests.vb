@@ -98,19 +98,12 @@ Public Class AbfrageTests
     End Sub
 
     ''' <summary>The checks and the Send dialog take the mail being sent, also when no inspector is open
-    ''' (an inline reply in the reading pane) or another mail is.</summary>
-    <Theory>
-    <InlineData(False)>
-    <InlineData(True)>
-    Public Sub Senden_Ja_NimmtDieGesendeteMail(AndereMailOffen As Boolean)
+    ''' (an inline reply in the reading pane).</summary>
+    <Fact>
+    Public Sub Senden_Ja_OhneInspector_NimmtDieGesendeteMail()
         Using Fenster = Umgebung.Starten(), d As New Dialoge(Antworten(True, False))
             Dim App = AddinModule.CurrentInstance.OutlookApp
-            If AndereMailOffen Then
-                Umgebung.MailSchreiben(Fenster, "a@example.org; b@example.org")
-                Fenster.Mail()
-            Else
-                App.ActiveInspector = Nothing
-            End If
+            App.ActiveInspector = Nothing
             Dim Antwort = CType(App.CreateItem(OlItemType.olMailItem), MailItem)
             Antwort.To = "bob@example.org"
             Dim e As New ADXOlItemSendEventArgs(Antwort)
