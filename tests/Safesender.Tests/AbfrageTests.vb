@@ -2,7 +2,7 @@ Imports AddinExpress.MSO
 Imports Microsoft.Office.Interop.Outlook
 Imports Safesender
 
-''' <summary>Jobs 3 and 17: the question on "Senden" (AbfrageSichersenden) and the help page, each run
+''' <summary>The question on "Senden" (AbfrageSichersenden) and the help page, each run
 ''' from the host example.</summary>
 Public Class AbfrageTests
 

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports Safesender
 
-''' <summary>Jobs 7 to 15: the SMS dialog and contact picker, the settings with master key, customer
+''' <summary>The SMS dialog and contact picker, the settings with master key, customer
 ''' account, forgotten account data, registration and licence key entry, and the licence status. Each
 ''' test starts the add-in from the host example with the refusing licence server stand-in; the dialogs
 ''' are opened from the ribbon and driven through their own links and buttons.</summary>
@@ -115,7 +115,7 @@ Public Class DialogTests
     Private Const Abgelehnt As String = "Aktivierung fehlgeschlagen: Die Anmeldedaten des Kundenkontos sind nicht korrekt."
 #End Region
 
-#Region "Job 9: settings"
+#Region "Settings"
     <Fact>
     Public Sub Einstellungen_ZeigtDemoLizenz_SpeichertUndZeigtWieder()
         Dim Lizenz As String() = Nothing, Wieder As Object() = Nothing
@@ -175,7 +175,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 10: master key"
+#Region "Master key"
     ''' <summary>Empty and unequal entries keep the dialog open and store nothing; equal ones are stored
     ''' and shown, and then "verwenden" with that key is saved.</summary>
     <Fact>
@@ -211,7 +211,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 11: customer account"
+#Region "Customer account"
     <Fact>
     Public Sub KundenKonto_AbgelehnterCode_SchreibtNichts_AktivierungScheitert_Lizenzeingabe()
         Dim Hinweis As String = Nothing
@@ -230,7 +230,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 12: account data forgotten"
+#Region "Account data forgotten"
     <Fact>
     Public Sub KontoVergessen_UngueltigeAdresseOhneAnfrage_GueltigeWirdAbgelehnt()
         Dim Hinweise As New List(Of String)
@@ -252,7 +252,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 13: registration"
+#Region "Registration"
     ''' <summary>Each row changes valid data (last name and street at their shortest) and names the
     ''' message expected; "Ort fehlt" in the Schweiz row shows that a four-digit postcode passed there.</summary>
     <Fact>
@@ -299,7 +299,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 14: licence key entry"
+#Region "Licence key entry"
     <Fact>
     Public Sub LizenzEintragen_MaskeGibtSpeichernFrei_AbgelehnterSchluesselSchliesstDialog()
         Const Schluessel As String = "ABCDE-12345-FGHIJ-67890-KLMNO-P1Q2R"
@@ -322,8 +322,8 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Job 15: licence status"
-    ''' <summary>Also job 7's gate: "SMS-senden" in the demo stops at the check and asks the server nothing.</summary>
+#Region "Licence status"
+    ''' <summary>Also the SMS dialog's gate: "SMS-senden" in the demo stops at the check and asks the server nothing.</summary>
     <Fact>
     Public Sub SmsSenden_OhneLizenz_DemoAbgelaufenMitShopseite_KeineKontoabfrage()
         Const Shop As String = "http://product.example/bezugsquellen"
@@ -353,7 +353,7 @@ Public Class DialogTests
     End Sub
 #End Region
 
-#Region "Jobs 7 and 8: SMS dialog and contact picker, behind the licence check"
+#Region "SMS dialog and contact picker, behind the licence check"
     Private Shared Function SmsDialog() As SmsSendForm
         Return New SmsSendForm(AddinModule.CurrentInstance.ImageListeIcon)
     End Function

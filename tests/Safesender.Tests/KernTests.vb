@@ -5,8 +5,8 @@ Imports Safesender
 Imports ZalbefenAutoUpdater.ZalbefenAutoUpdate
 
 ''' <summary>The core pieces through the program's own classes: INI files, Crypt, the licence files,
-''' the read rules of the Ini classes, job 19 (IniLicLiefer, IniVersion, GlobalDefs helpers), job 16
-''' (UpdateManager) and job 18 (the licence-server client HttpUebertragung/HttpWorker).</summary>
+''' the read rules of the Ini classes, the public helpers (IniLicLiefer, IniVersion, GlobalDefs), the
+''' update check (UpdateManager) and the licence-server client (HttpUebertragung/HttpWorker).</summary>
 Public Class KernTests
 
     Public Sub New()
@@ -112,10 +112,10 @@ Public Class KernTests
         Assert.Equal(Erwartet, New IniProxy(GlobalDefs.AppPathLog).ProxyPort)
     End Sub
 
-    ' ---- job 19: public helpers ----
+    ' ---- public helpers ----
 
     <Fact>
-    Public Sub Job19_LieferdateiUndVersionIni_LesenZurueck()
+    Public Sub LieferdateiUndVersionIni_LesenZurueck()
         Dim Datei As String = GlobalDefs.AppPathData & "Lieferung.lic"
         Dim Erstellt As New Date(2024, 3, 5, 14, 30, 15)
         Dim Liefer As New IniLicLiefer(Datei, GlobalDefs.AppPathLog)
@@ -148,7 +148,7 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job19_FunktionsStringsInFesterFeldfolge()
+    Public Sub FunktionsStringsInFesterFeldfolge()
         Assert.Equal("15|1|A1|L1|user|pw|PC",
                      GlobalDefs.GetFunctionStringCrypted(ehttpFunctions.LicSmsSendKontoStand, Produkte.Safesender, "A1", "L1", "user", "pw", "PC"))
         Assert.Equal("16|1|A1||user|pw|PC|a@b.de|Text|0170|0171",
@@ -159,7 +159,7 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job19_VorlagenVariablen_GrossKleinschreibungZaehlt()
+    Public Sub VorlagenVariablen_GrossKleinschreibungZaehlt()
         Dim Datum As New Date(2024, 3, 5, 9, 8, 7)
         Assert.Equal("Am " & Datum.ToString & " Mail M-1 an bob (M-1) [date] [Key]",
                      GlobalDefs.ReplaceTemplateVariablen("Am [Date] Mail [Mailid] an [Receiver] ([Mailid]) [date] [Key]", Datum, "M-1", "ich", "bob"))
@@ -167,10 +167,10 @@ Public Class KernTests
                      GlobalDefs.ReplaceTemplateVariablenSMS("Schlüssel [Key] für [Receiver], Mail [Mailid] vom [Date] [key]", "K3y!", Datum, "M-1", "ich", "bob"))
     End Sub
 
-    ' ---- job 16: update check ----
+    ' ---- update check ----
 
     <Fact>
-    Public Sub Job16_NeuereVersion_WirdGefundenGeladenUndGestartet()
+    Public Sub NeuereVersion_WirdGefundenGeladenUndGestartet()
         ' The "installer" is a script that leaves a mark, so that its start can be seen.
         Dim Marke As String = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N"))
         Dim Inhalt As Byte() = Encoding.ASCII.GetBytes("#!/bin/sh" & vbLf & "touch " & Marke & vbLf)
@@ -194,7 +194,7 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job16_GleicheVersion_IstKeinUpdate()
+    Public Sub GleicheVersion_IstKeinUpdate()
         Using Server As New Webserver(Function(Anfrage) Nothing)
             Server.Manifest("1.6.0.0", "http://127.0.0.1:" & Server.Port & "/Setup.exe")
             Assert.False(New UpdateManager(New Version(1, 6, 0, 0), Server.Adresse & "Safesender.xml").UpdateExists)
@@ -202,16 +202,16 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job16_ManifestNichtErreichbar_FalseUndLog()
+    Public Sub ManifestNichtErreichbar_FalseUndLog()
         Dim Url As String = "http://127.0.0.1:" & Umgebung.FreierPort & "/Safesender.xml"
         Assert.False(New UpdateManager(New Version(1, 5, 0, 0), Url).UpdateExists)
         Assert.Contains("Updateprüfung nicht möglich: " & Url, Umgebung.LogText())
     End Sub
 
-    ' ---- job 18: licence-server client ----
+    ' ---- licence-server client ----
 
     <Fact>
-    Public Sub Job18_Lizenzserver_ErhaeltVerschluesselteFelder()
+    Public Sub Lizenzserver_ErhaeltVerschluesselteFelder()
         Using Server As New LizenzServer
             Assert.Equal(-113, New HttpUebertragung(GlobalDefs.AppPathLog, "KONTO1", "pw").SmsAccountKontoStand())
             LizenzServer.Warten(Function() Server.Text.Contains("->"))
@@ -226,7 +226,7 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job18_IndividuellerProxy_ErhaeltAbsoluteUrl()
+    Public Sub IndividuellerProxy_ErhaeltAbsoluteUrl()
         Using Proxy As New Webserver(Function(Anfrage) Encoding.ASCII.GetBytes(tools.tool.Crypt("7")))
             ServerEintragen("lizenz.invalid:8085")
             Dim Ini As New IniProxy(GlobalDefs.AppPathLog)
@@ -243,14 +243,14 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job18_KeinServer_Minus5UndLog()
+    Public Sub KeinServer_Minus5UndLog()
         ServerEintragen("127.0.0.1:" & Umgebung.FreierPort)
         Assert.Equal(-5, New HttpUebertragung(GlobalDefs.AppPathLog, "KONTO1", "pw").SmsAccountKontoStand())
         Assert.Contains("Fehler -5", Umgebung.LogText())
     End Sub
 
     <Fact>
-    Public Sub Job18_UnlesbareAntwort_Minus2()
+    Public Sub UnlesbareAntwort_Minus2()
         Using Server As New Webserver(Function(Anfrage) Encoding.ASCII.GetBytes("<html>Wartung</html>"))
             ServerEintragen("127.0.0.1:" & Server.Port)
             Assert.Equal(-2, New HttpUebertragung(GlobalDefs.AppPathLog, "KONTO1", "pw").SmsAccountKontoStand())
@@ -258,7 +258,7 @@ Public Class KernTests
     End Sub
 
     <Fact>
-    Public Sub Job18_ProxyAktivOhneArt_FaelltNichtAus()
+    Public Sub ProxyAktivOhneArt_FaelltNichtAus()
         ServerEintragen("127.0.0.1:" & Umgebung.FreierPort)
         Dim Ini As New IniProxy(GlobalDefs.AppPathLog) With {.ProxyAktiviert = True}
         Assert.Equal(-5, New HttpUebertragung(GlobalDefs.AppPathLog, "KONTO1", "pw").SmsAccountKontoStand())

@@ -1,6 +1,6 @@
 Imports Safesender
 
-''' <summary>Jobs 4, 5 and 6: secure send from the Send dialog, the key mail to the own inbox and the key
+''' <summary>Secure send from the Send dialog, the key mail to the own inbox and the key
 ''' by SMS, each run from the host example ("sicher senden", then "Senden" in the dialog). Unlicensed,
 ''' "Senden" first shows "Demo-Lizenz abgelaufen", which Dialoge answers.</summary>
 Public Class SendTests

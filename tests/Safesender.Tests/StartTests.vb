@@ -1,6 +1,6 @@
 Imports Safesender
 
-''' <summary>Jobs 1 and 2: the start and "sicher senden", each
+''' <summary>The start and "sicher senden", each
 ''' run from the host example.</summary>
 Public Class StartTests
 
