@@ -3,12 +3,12 @@ Imports tools
 
 ''' <summary>
 ''' Schreibt die Schlüssel-Info-Mail (Schlüssel, Empfänger, Betreff, Mail-Id, Datum) in den
-''' Posteingang des Absenders. d ist True, wenn die Mail dort abgelegt wurde.
+''' Posteingang des Absenders. Abgelegt ist True, wenn die Mail dort abgelegt wurde.
 ''' </summary>
 Public Class CreatePasswortMail
 
     ''' <summary>True, wenn die Schlüssel-Mail im Posteingang liegt.</summary>
-    Public d As Boolean = False
+    Public Abgelegt As Boolean = False
 
     Sub New(Empfaenger As String, Betreff As String, Absender As String, MailId As String, Passwort As String, LogPfad As String)
         log.LogPfadFestlegen(LogPfad)
@@ -23,11 +23,11 @@ Public Class CreatePasswortMail
             Dim Posteingang As Outlook.MAPIFolder = App.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
             Dim Verschoben As Object = Mail.Move(Posteingang)
 
-            d = Verschoben IsNot Nothing
-            If Not d Then log.Logschreiben("Schlüssel-Mail wurde nicht in den Posteingang verschoben.")
+            Abgelegt = Verschoben IsNot Nothing
+            If Not Abgelegt Then log.Logschreiben("Schlüssel-Mail wurde nicht in den Posteingang verschoben.")
 
         Catch ex As System.Exception
-            d = False
+            Abgelegt = False
             log.Logschreiben("Fehler beim Ablegen der Schlüssel-Mail im Posteingang: " & ex.Message)
         End Try
     End Sub

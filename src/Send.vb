@@ -6,7 +6,7 @@ Imports tools
 Public Class Send
 
     Private IniSettings As IniSettings
-    Private Schluessel As New RandomPassword
+    Private SchluesselGenerator As New RandomPassword
     Private ImageListe As ImageList
     Private MailId As String
     Private _Empfaengeradresse As String
@@ -40,7 +40,7 @@ Public Class Send
     ''' <summary>
     ''' Any way of closing, including the title bar, clears _Running.
     ''' </summary>
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
+    Private Sub Send_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
         _Running = False
     End Sub
 
@@ -52,7 +52,7 @@ Public Class Send
         CenterToParent()
         ' The same MailId goes to both Sender and CreatePasswortMail, so the key mail and the sent
         ' mail share one id for this dialog.
-        MailId = MakeUniqueKey2()
+        MailId = MakeUniqueKey()
         ' The key is the enum name plus ".png", for example "safesender_senden_64x64.png", and it
         ' must exist in the ImageList passed in.
         PictureBox1.Image = ImageListe.Images(Enums.Icons.safesender_senden_64x64.ToString & ".png")
@@ -99,7 +99,7 @@ Public Class Send
             If IniEmpfaenger.Password = "" Then
                 ' Checking rbKeyManuell fires rbKeyManuell_CheckedChanged, which generates another
                 ' key, so txtSchluessel ends up holding that second key, not this one.
-                txtSchluessel.Text = Schluessel.Generate()
+                txtSchluessel.Text = SchluesselGenerator.Generate()
                 rbKeyManuell.Checked = True
                 rbKeyLast.Checked = False
                 rbKeyLast.Enabled = False
@@ -111,7 +111,7 @@ Public Class Send
                 rbKeyLast.Enabled = True
             End If
         Else
-            txtSchluessel.Text = Schluessel.Generate()
+            txtSchluessel.Text = SchluesselGenerator.Generate()
             rbKeyManuell.Checked = True
             rbKeyLast.Checked = False
             rbKeyLast.Enabled = False
@@ -123,7 +123,7 @@ Public Class Send
     ''' Each time this option becomes checked, a fresh key replaces the one shown.
     ''' </summary>
     Private Sub rbKeyManuell_CheckedChanged(sender As Object, e As EventArgs) Handles rbKeyManuell.CheckedChanged
-        If rbKeyManuell.Checked Then txtSchluessel.Text = Schluessel.Generate()
+        If rbKeyManuell.Checked Then txtSchluessel.Text = SchluesselGenerator.Generate()
     End Sub
 
     ''' <summary>
@@ -156,8 +156,7 @@ Public Class Send
 
     Private Sub btSenden_Click(sender As Object, e As EventArgs) Handles btSenden.Click
         Dim Betreff As String = _mailmessage.Subject
-        ' This local Schluessel hides the RandomPassword field and is the key text at click time.
-        ' The SMS body below uses it.
+        ' Schluessel is the key text at click time. The SMS body below uses it.
         Dim Schluessel As String = txtSchluessel.Text
 
         Dim CheckLicStatus As Enums.LizenzTyp = Lizenzpruefung.LizenzStatusMeldung
@@ -215,7 +214,7 @@ Public Class Send
                                       "noreply@securemail.example",
                                       MailId,
                                       txtSchluessel.Text, AppPathLog)
-            If PwMail.d = False Then log.Logschreiben("Fehler beim Schreiben der internen SchlüsselMail")
+            If PwMail.Abgelegt = False Then log.Logschreiben("Fehler beim Schreiben der internen SchlüsselMail")
         End If
 
 
@@ -298,12 +297,11 @@ Public Class Send
 
     End Function
 
-    Function MakeUniqueKey2() As String
+    Function MakeUniqueKey() As String
         ' The default Date.ToString has no fractions of a second, so dialogs loaded within the
         ' same second get the same key. The Integer hash prints as up to 8 hex digits, and
         ' negative values print as two's complement (-1 gives "ffffffff").
-        Dim key As String = Date.Now.ToString.GetHashCode.ToString("x")
-        Return key
+        Return Date.Now.ToString.GetHashCode.ToString("x")
 
     End Function
 
@@ -312,18 +310,18 @@ Public Class Send
     End Sub
 
     Private Sub BtAktualisieren_Click(sender As Object, e As EventArgs)
-        txtSchluessel.Text = Schluessel.Generate()
+        txtSchluessel.Text = SchluesselGenerator.Generate()
     End Sub
 
-    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtMobilnummer_KeyPress(sender As Object, e As KeyPressEventArgs)
 
         Dim Zeichen = Asc(e.KeyChar)
 
         ' erlaubte zeichen: 0-9, Backspace, Leerzeichen, +
 
-        If Zeichen >= 48 AndAlso Zeichen <= 57 Then
-        ElseIf Zeichen = 8 Then
-        ElseIf Zeichen = 32 Then
+        If Zeichen >= Keys.D0 AndAlso Zeichen <= Keys.D9 Then
+        ElseIf Zeichen = Keys.Back Then
+        ElseIf Zeichen = Keys.Space Then
         ElseIf Zeichen = 43 Then
 
         Else
@@ -408,10 +406,9 @@ Public Class Send
     End Sub
 
     ''' <summary>
-    ''' This handles KeyDown despite its name, so any key pressed in the field clears the shown
-    ''' contact name.
+    ''' Any key pressed in the field clears the shown contact name.
     ''' </summary>
-    Private Sub txtMobilnummer_TextChanged(sender As Object, e As EventArgs) Handles txtMobilnummer.KeyDown
+    Private Sub txtMobilnummer_KeyDown(sender As Object, e As EventArgs) Handles txtMobilnummer.KeyDown
         lblSmsEmpfaenger.Text = ""
     End Sub
 
