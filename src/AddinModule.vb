@@ -125,8 +125,7 @@ Partial Public Class AddinModule
                         End If
 
                         _Running = True
-                        Dim strBetreff As String = _mailmessage.Subject
-                        Dim SendForm As New Send(ImageListeIcon, GetMailaddressFromOutlookMailItem, GetSenderMailadresse(), strBetreff)
+                        Dim SendForm As New Send(ImageListeIcon, GetMailaddressFromOutlookMailItem, GetSenderMailadresse(), _mailmessage.Subject)
                         Dim monitor As Rectangle = System.Windows.Forms.Screen.GetBounds(SendForm)
                         With SendForm
                             .MaximizeBox = False
