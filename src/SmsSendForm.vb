@@ -77,12 +77,12 @@ Public Class SmsSendForm
 
         Select Case Kontostand
             Case Is < 0
-                lblSmsGuthabenValue.Text = "Guthaben: " & 0.ToString & " Sms"
+                lblSmsGuthabenValue.Text = "Guthaben: 0 Sms"
                 MsgBox("Fehler bei der Abfrage des SMS-Dienst. Internetverbindung vorhanden?", MsgBoxStyle.Information, "Abfrage des SMS-Dienst nicht möglich")
                 log.Logschreiben("Fehler bei der Abfrage des SMS-Dienst. Internetverbindung vorhanden? " & txtMobilnummer.Text)
                 Kontostand = 0
             Case 0
-                lblSmsGuthabenValue.Text = "Guthaben: " & 0.ToString & " Sms"
+                lblSmsGuthabenValue.Text = "Guthaben: 0 Sms"
                 MsgBox("SMS konnte nicht versendet werden. Kein Guthaben vorhanden!", MsgBoxStyle.Information, "Kein SMS-Guthaben vorhanden.")
                 log.Logschreiben("SMS konnte nicht versendet werden. Kein Guthaben vorhanden! " & txtMobilnummer.Text)
                 Kontostand = 0
@@ -155,9 +155,7 @@ Public Class SmsSendForm
         Close()
     End Sub
 
-    Private Sub TextBox1_TextChanged(sender As Object, e As System.EventArgs) Handles txtSMSNachricht.TextChanged
-        Dim anz As String = txtSMSNachricht.TextLength
-
+    Private Sub txtSMSNachricht_TextChanged(sender As Object, e As System.EventArgs) Handles txtSMSNachricht.TextChanged
         Dim smsAnzahl As Integer = 1
 
         If txtSMSNachricht.TextLength = 0 Then
@@ -214,7 +212,7 @@ Public Class SmsSendForm
     ''' Runs on every key press in the number box, so a name picked from contacts is not left beside
     ''' a number typed by hand.
     ''' </summary>
-    Private Sub txtMobilnummer_TextChanged(sender As Object, e As EventArgs) Handles txtMobilnummer.KeyDown
+    Private Sub txtMobilnummer_KeyDown(sender As Object, e As EventArgs) Handles txtMobilnummer.KeyDown
         lblSmsEmpfaenger.Text = ""
     End Sub
 
@@ -222,7 +220,7 @@ Public Class SmsSendForm
         Me.Close()
     End Sub
 
-    Private Sub txtMobilnummer_TextChanged(sender As Object, e As KeyEventArgs) Handles txtMobilnummer.KeyDown
+    Private Sub txtMobilnummer_KeyDown(sender As Object, e As KeyEventArgs) Handles txtMobilnummer.KeyDown
 
     End Sub
 End Class
