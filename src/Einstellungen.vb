@@ -27,7 +27,7 @@ Partial Public Class Einstellungen
     Private IniUsr As IniLicUsr
     Private Lizenzpruefung As Lizenzpruefung
 
-    Private Sub EinstellungenNeu_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub Einstellungen_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Ini = New IniSettings(GlobalDefs.AppIniSettings, GlobalDefs.AppPathLog)
         IniUsr = New IniLicUsr(GlobalDefs.LizenzdateiAktivierung, GlobalDefs.AppPathLog)
@@ -189,11 +189,11 @@ Partial Public Class Einstellungen
         keyvalue = Asc(e.KeyChar)
 
         Select Case keyvalue
-            Case 48 To 57
-            Case 8, 32
+            Case Keys.D0 To Keys.D9
+            Case Keys.Back, Keys.Space
             Case 22, 17, 24
             Case 45, 46, 95
-            Case 65 To 90
+            Case Keys.A To Keys.Z
             Case 97 To 122
 
             Case Else
@@ -393,7 +393,7 @@ Partial Public Class Einstellungen
         ChkProxyIndividuell.Enabled = chkProxyAktiv.Checked
     End Sub
 
-    Private Sub TabControlAdv1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl.SelectedIndexChanged
+    Private Sub TabControl_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl.SelectedIndexChanged
 
         If TabControl.SelectedIndex = 4 Then
             AenderungenLaden()
