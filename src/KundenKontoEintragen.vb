@@ -105,8 +105,8 @@ Public Class KundenKontoEintragen
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim oRegistiieren As New Registrierung(ImageListe, GlobalDefs.AppPathLog)
-        oRegistiieren.ShowDialog()
+        Dim oRegistrierung As New Registrierung(ImageListe, GlobalDefs.AppPathLog)
+        oRegistrierung.ShowDialog()
 
     End Sub
 

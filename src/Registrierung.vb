@@ -31,7 +31,7 @@ Public Class Registrierung
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Registierung_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Registrierung_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Fixed3D
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -83,7 +83,7 @@ Public Class Registrierung
                 ' the dialog open. A result above 1 matches no case, so nothing is shown and the
                 ' dialog stays open.
                 Select Case httpErgebnis
-                    Case -121 'Registrierung erfolgreich aber Mail nicht raus
+                    Case IniEnums.eAktivierungsResponse.AccountEMailSendenFehlgeschlagen 'Registrierung erfolgreich aber Mail nicht raus
                         tools.log.Logschreiben("Kundenkonto wurde erfolgreich angelegt, jedoch ist das Senden der E-Mail an " & Me.txtEMail.Text & " fehlgeschlagen")
                         MsgBox("Kundenkonto wurde erfolgreich angelegt, jedoch ist das Senden der E-Mail fehlgeschlagen." & vbNewLine & "Bitte Kontoinformationen in einigen Minuten erneut anfordern", MsgBoxStyle.Information, "Registrierung erfolgreich. Mailversand fehlgeschlagen")
                         Me.Close()
@@ -228,7 +228,7 @@ Public Class Registrierung
     Private Function EingabePruefen() As Boolean
         ' Fields are checked in on-screen order. The first failure shows a message, moves focus to
         ' that field and returns False, so only one problem is reported per click.
-        Dim abstand As Integer
+        Dim PlzMindestlaenge As Integer
         Try
             ' The company is only required while LizenzSchonRegistriert is False. Only
             ' Lizenznummerprufen sets it to True, when the account or product is already
@@ -264,12 +264,12 @@ Public Class Registrierung
             ' A German postal code needs 5 digits and any other country needs 4. For example,
             ' "8000" passes with "Schweiz" but fails with "Deutschland". txtPlz.MaxLength is 5, so
             ' longer codes cannot be typed.
-            abstand = 5
+            PlzMindestlaenge = 5
             ' This compares the displayed text. Any other value, including an empty selection,
             ' uses the 4-digit minimum.
-            If Me.cmbLand.Text <> "Deutschland" Then abstand = 4
+            If Me.cmbLand.Text <> "Deutschland" Then PlzMindestlaenge = 4
 
-            If Me.txtPlz.Text.Length < abstand Then
+            If Me.txtPlz.Text.Length < PlzMindestlaenge Then
                 OrderMeldung("Postleitzahl fehlt oder falsch. Bitte korrigieren.", "PLZ fehlt")
                 Me.txtPlz.Focus()
                 Return False
