@@ -38,7 +38,7 @@ Public Class HttpWorker
 
         Try
 
-            Dim _Request As HttpWebRequest = CType(WebRequest.Create(REquestUrl(UrlWert)), HttpWebRequest)
+            Dim _Request As HttpWebRequest = CType(WebRequest.Create(RequestUrl(UrlWert)), HttpWebRequest)
             _Request.ProtocolVersion = HttpVersion.Version10
             ' 12000 ms, so a request waits at most 12 seconds for a response.
             _Request.Timeout = 12000
@@ -46,8 +46,7 @@ Public Class HttpWorker
 
 
             If _ProxyDefault Then
-                Dim _defaultProxy As IWebProxy = WebRequest.DefaultWebProxy
-                _Request.Proxy = _defaultProxy
+                _Request.Proxy = WebRequest.DefaultWebProxy
             End If
 
             ' This is checked after the default proxy, so when both flags are set the individual
@@ -101,15 +100,11 @@ Public Class HttpWorker
 
     End Function
 
-    Private Function REquestUrl(UrlWert As String) As String
-
-        Dim BasisUrl As String = _UrlBasis
-
-        UrlWert = tools.tool.Crypt(UrlWert)
+    Private Function RequestUrl(UrlWert As String) As String
 
         ' No separator is inserted, so _UrlBasis must already end where the encrypted value
         ' belongs.
-        Return BasisUrl & UrlWert
+        Return _UrlBasis & tools.tool.Crypt(UrlWert)
 
 
     End Function
