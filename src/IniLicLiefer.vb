@@ -20,111 +20,111 @@ Public Class IniLicLiefer
 #Region "Definieren der einzelnen Property"
     Public Property KontoName() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Account, LicUsrKey.KontoName, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Account, LicLieferKey.KontoName, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Account, LicUsrKey.KontoName, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Account, LicLieferKey.KontoName, value)
         End Set
     End Property
     Public Property ErstelltAm() As Date
         Get
-            Return GetSetDate(IniEnums.GetSet.GetMode, LicUsrHeader.Account, LicUsrKey.ErstelltAm)
+            Return GetSetDate(IniEnums.GetSet.GetMode, LicLieferHeader.Account, LicLieferKey.ErstelltAm)
         End Get
         Set(value As Date)
             ' The Date becomes text in the current culture, so the stored form depends on the
             ' machine's date settings. A file written under another culture may read back as
             ' Date.MinValue.
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Account, LicUsrKey.ErstelltAm, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Account, LicLieferKey.ErstelltAm, value)
         End Set
     End Property
     Public Property Produktname() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Account, LicUsrKey.Produktname, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Account, LicLieferKey.Produktname, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Account, LicUsrKey.Produktname, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Account, LicLieferKey.Produktname, value)
         End Set
     End Property
     Public Property Registriert() As Boolean
         Get
             ' Only "true" or "1", in any letter case, read as True, and any other text gives
             ' False.
-            Return GetSetBoolean(IniEnums.GetSet.GetMode, LicUsrHeader.Account, LicUsrKey.Registriert, False)
+            Return GetSetBoolean(IniEnums.GetSet.GetMode, LicLieferHeader.Account, LicLieferKey.Registriert, False)
         End Get
         Set(value As Boolean)
-            GetSetBoolean(IniEnums.GetSet.SetMode, LicUsrHeader.Account, LicUsrKey.Registriert, value)
+            GetSetBoolean(IniEnums.GetSet.SetMode, LicLieferHeader.Account, LicLieferKey.Registriert, value)
         End Set
     End Property
     Public Property Lizenz1() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz1, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz1, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz1, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz1, value)
         End Set
     End Property
     Public Property Lizenz2() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz2, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz2, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz2, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz2, value)
         End Set
     End Property
     Public Property Lizenz3() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz3, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz3, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz3, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz3, value)
         End Set
     End Property
     Public Property Lizenz4() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz4, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz4, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz4, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz4, value)
         End Set
     End Property
     Public Property Lizenz5() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz5, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz5, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz5, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz5, value)
         End Set
     End Property
     Public Property Lizenz6() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz6, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz6, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz6, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz6, value)
         End Set
     End Property
     Public Property Lizenz7() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz7, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz7, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz7, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz7, value)
         End Set
     End Property
     Public Property Lizenz8() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz8, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz8, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz8, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz8, value)
         End Set
     End Property
     Public Property Lizenz9() As String
         Get
-            Return GetSetString(IniEnums.GetSet.GetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz9, "")
+            Return GetSetString(IniEnums.GetSet.GetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz9, "")
         End Get
         Set(value As String)
-            GetSetString(IniEnums.GetSet.SetMode, LicUsrHeader.Lizenz, LicUsrKey.Lizenz9, value)
+            GetSetString(IniEnums.GetSet.SetMode, LicLieferHeader.Lizenz, LicLieferKey.Lizenz9, value)
         End Set
     End Property
 
@@ -143,7 +143,7 @@ Public Class IniLicLiefer
     ''' Get returns the INI_Read result with an empty default. Set and any other mode return
     ''' Nothing.
     ''' </summary>
-    Private Function GetSetString(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicUsrHeader, ByVal iniKey As LicUsrKey, Optional Value As String = "") As String
+    Private Function GetSetString(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicLieferHeader, ByVal iniKey As LicLieferKey, Optional Value As String = "") As String
         Select Case GetSetMode
             Case IniEnums.GetSet.GetMode
                 Return INI_Read(IniHeader.ToString, iniKey.ToString, "", Me._LizenzDatei)
@@ -156,7 +156,7 @@ Public Class IniLicLiefer
     ''' Any text that IsDate rejects, empty included, gives Date.MinValue, and every branch of the
     ''' inner Select returns that same value. The Set path also returns Date.MinValue.
     ''' </summary>
-    Private Function GetSetDate(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicUsrHeader, ByVal iniKey As LicUsrKey, Optional ByVal Value As Date = #1/1/1900#) As Date
+    Private Function GetSetDate(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicLieferHeader, ByVal iniKey As LicLieferKey, Optional ByVal Value As Date = #1/1/1900#) As Date
         Select Case GetSetMode
             Case IniEnums.GetSet.GetMode
                 Dim Result As String = INI_Read(IniHeader.ToString, iniKey.ToString, #1/1/1900#, Me._LizenzDatei)
@@ -186,7 +186,7 @@ Public Class IniLicLiefer
     ''' Text that IsNumeric accepts but that exceeds the Integer range, such as "3000000000", makes
     ''' Integer.Parse throw OverflowException. Other non-numeric text gives 0.
     ''' </summary>
-    Private Function GetSetInteger(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicUsrHeader, ByVal iniKey As LicUsrKey, Optional Value As Integer = 0) As Integer
+    Private Function GetSetInteger(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicLieferHeader, ByVal iniKey As LicLieferKey, Optional Value As Integer = 0) As Integer
         Select Case GetSetMode
             Case IniEnums.GetSet.GetMode
                 Dim Result As String = INI_Read(IniHeader.ToString, iniKey.ToString, "0", Me._LizenzDatei)
@@ -211,7 +211,7 @@ Public Class IniLicLiefer
     ''' Reads are lower-cased, so "TRUE" and "True" both match. Empty, "false" and "0" give False,
     ''' and "true" and "1" give True. Any other text returns Nothing, which converts to False.
     ''' </summary>
-    Private Function GetSetBoolean(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicUsrHeader, ByVal iniKey As LicUsrKey, Optional Value As Boolean = False) As Boolean
+    Private Function GetSetBoolean(ByVal GetSetMode As IniEnums.GetSet, ByVal IniHeader As LicLieferHeader, ByVal iniKey As LicLieferKey, Optional Value As Boolean = False) As Boolean
         Select Case GetSetMode
             Case IniEnums.GetSet.GetMode
                 Dim result As String = INI_Read(IniHeader.ToString, iniKey.ToString, "false", Me._LizenzDatei).ToLower
@@ -244,7 +244,7 @@ Public Class IniLicLiefer
     ''' Member names, through ToString, become the INI section names, so renaming one changes where
     ''' values are stored and leaves existing files unread. The numeric values are never written.
     ''' </summary>
-    Private Enum LicUsrHeader As Integer
+    Private Enum LicLieferHeader As Integer
         Account = 0
         Lizenz = 1
     End Enum
@@ -253,7 +253,7 @@ Public Class IniLicLiefer
     ''' Member names become the INI key names, so renaming one loses access to values already in the
     ''' file.
     ''' </summary>
-    Private Enum LicUsrKey As Integer
+    Private Enum LicLieferKey As Integer
         KontoName = 0
         ErstelltAm = 1
         Produktname = 2

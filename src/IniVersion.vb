@@ -43,7 +43,7 @@ Public Class IniVersion
     ''' <summary>
     ''' True only when Version.ini exists; no key is read.
     ''' </summary>
-    Public Function ExistsProxySettings() As Boolean
+    Public Function ExistsVersionSettings() As Boolean
 
         If System.IO.File.Exists(IniDatei) Then
             Return True
